@@ -140,14 +140,14 @@ Partial Class HK_HouseKeepingHome
             'run for schedules
 
 
-            For Each dr As DataRow In _dtEmpRec.Rows
+            For Each dr1 As DataRow In _dtRec.Rows
                 'run for schedule employees
-                For Each dr1 As DataRow In _dtRec.Rows
+                For Each dr As DataRow In _dtEmpRec.Rows
                     If dr1("DP_SLNO") = dr("DP_SLNO") Then
                         strWhere1 = strWhere1 & dr("EMC_NAME").ToString.Trim & ","
                     End If
-                    dr1("Employees") = strWhere1.TrimEnd(",")
                 Next
+                dr1("Employees") = strWhere1.TrimEnd(",")
                 strWhere1 = ""
 
                 _dtRec.AcceptChanges()
@@ -914,8 +914,7 @@ Partial Class HK_HouseKeepingHome
             dt = bllHouse.GetEmployee("HK", "", "")
             If dt.Rows.Count > 0 Then
                 For Each dr As DataRow In dt.Rows
-                    _returnValue.Add("EMPCODE", dr("EMPCODE"))
-                    _returnValue.Add("EMPNAME", dr("EMPNAME"))
+                    _returnValue.Add(dr("EMPCODE"), dr("EMPNAME"))
                 Next
             End If
             Return _returnValue
