@@ -14,6 +14,15 @@ Public Module TestDatabase
                 "INSERT INTO HK_OUTLET VALUES ('O1', 'MAIN STORE', 'HK', 'H1'), ('O2', 'WEST STORE', 'HK', 'H1');")
     End Sub
 
+    ' A plan with one detail a day from its first to its last day, for an employee and a location or a room.
+    Public Function AddPlan(first As Date, last As Date, type As String, remarks As String, employee As String, Optional location As Integer = 0, Optional room As String = Nothing, Optional shift As String = "S1") As Long
+        Dim slno As Long = CLng(Column($"INSERT INTO HK_DUTYPLANMAST (DPD_FDATE, DPD_TDATE, DPC_REMARKS, SH_TYPE) VALUES ('{first:yyyy-MM-dd}', '{last:yyyy-MM-dd}', '{remarks}', '{type}') RETURNING DP_SLNO")(0))
+        Execute($"INSERT INTO HK_DUTYPLANDETL (DP_SLNO, DPD_SDATE, SH_CODE, EM_CODE, DPC_WEEKOFF, HL_CODE, BD_CODE, NS_CODE, BUILD_CODE, FLOOR_CODE) " &
+                $"SELECT {slno}, d, '{shift}', '{employee}', 'SUNDAY', {If(location = 0, "NULL", location.ToString())}, {If(room Is Nothing, "NULL", $"'{room}'")}, {If(room Is Nothing, "NULL", "'NS1'")}, 'A', '1' " &
+                $"FROM generate_series('{first:yyyy-MM-dd}'::date, '{last:yyyy-MM-dd}'::date, interval '1 day') d")
+        Return slno
+    End Function
+
     Public Sub Execute(sql As String)
         Using connection As New NpgsqlConnection(ConnectionString)
             connection.Open()

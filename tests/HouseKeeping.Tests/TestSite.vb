@@ -37,7 +37,7 @@ Public Class TestSite
         For Each tag As Match In Regex.Matches(Html, "<input\b[^>]*>")
             Dim name As String = Attribute(tag.Value, "name")
             Dim type As String = Attribute(tag.Value, "type")
-            If name Is Nothing OrElse type = "submit" OrElse type = "button" Then Continue For
+            If name Is Nothing OrElse type = "submit" OrElse type = "button" OrElse type = "image" Then Continue For
             If (type = "checkbox" OrElse type = "radio") AndAlso Not tag.Value.Contains("checked") Then Continue For
             Fields(name) = If(Attribute(tag.Value, "value"), If(type = "checkbox", "on", ""))
         Next
@@ -69,6 +69,19 @@ Public Class TestSite
         If Not form.ContainsKey(Prefix & "she") Then form(Prefix & "she") = "radMonthly"
         Load(Send(New HttpRequestMessage(HttpMethod.Post, PagePath) With {.Content = New FormUrlEncodedContent(form)}))
         Return Html
+    End Function
+
+    ' Presses an image button of a row of the plan list, such as EditShedule or btnCopySchedule.
+    Public Function PressImage(rowButtonName As String) As String
+        Dim form As New Dictionary(Of String, String)(Fields) From {{rowButtonName & ".x", "1"}, {rowButtonName & ".y", "1"}}
+        Load(Send(New HttpRequestMessage(HttpMethod.Post, PagePath) With {.Content = New FormUrlEncodedContent(form)}))
+        Return Html
+    End Function
+
+    ' The name of an image button with that ID in the plan list's row of the plan.
+    Public Function RowButton(id As String, slno As Long) As String
+        Dim row As String = Regex.Matches(Html, "<tr title=[\s\S]*?</tr>").First(Function(m) m.Value.Contains("value=""" & slno & """")).Value
+        Return Regex.Match(row, "name=""([^""]*\$" & id & ")""").Groups(1).Value
     End Function
 
     ' Calls a page method as the page's script does and gives its JSON answer.
