@@ -525,7 +525,7 @@ Partial Class HK_HouseKeepingHome
         Dim strWhere1 As String = ""
 
         Try
-            RptPlanList.DataSource = Nothing
+            RptPlanList.DataSource = New DataTable
             RptPlanList.DataBind()
 
             If txtScheFrom.Text.Trim.Length > 0 And txtScheTo.Text.Trim.Length > 0 Then
@@ -664,7 +664,6 @@ Partial Class HK_HouseKeepingHome
                 txtEmpId.Focus()
                 RunScript("datepickerSet();")
                 RunScript("ShowPopup();")
-                RunScript("retun false")
                 Exit Sub
             End If
 
@@ -692,14 +691,12 @@ Partial Class HK_HouseKeepingHome
                 txtCleanedTime.Focus()
                 RunScript("datepickerSet();")
                 RunScript("ShowPopup();")
-                RunScript("retun false")
                 Exit Sub
             End If
 
             If txtCleanedBy.Value.Length > 0 Then
                 .sRemarks = txtCleanedBy.Value.Trim.Replace("'", "''").ToUpper
             Else
-                RunScript("retun false;")
                 RunScript("ShowError('Warning','Must enter remark ...');")
                 txtCleanedBy.Focus()
                 RunScript("datepickerSet();")
@@ -754,14 +751,12 @@ Partial Class HK_HouseKeepingHome
             hidRomCodeMain.Value = ""
             hidLocCodeMain.Value = ""
         Else
-            RunScript("retun false")
             RunScript("ShowError('Warning','Failed to save clean status completions ');")
             RunScript("datepickerSet();")
             RunScript("ShowPopup();")
             txtCleanedBy.Focus()
         End If
         RunScript("$('#divOverlaymsg').hide();")
-        RunScript("retun true")
     End Sub
 
 
@@ -1371,7 +1366,7 @@ Partial Class HK_HouseKeepingHome
                 RepEmployee.DataSource = dtLoc
                 RepEmployee.DataBind()
             Else
-                RepEmployee.DataSource = Nothing
+                RepEmployee.DataSource = New DataTable
                 RepEmployee.DataBind()
             End If
 
@@ -1379,7 +1374,7 @@ Partial Class HK_HouseKeepingHome
                 RepLocAdd.DataSource = dtLoc2
                 RepLocAdd.DataBind()
             Else
-                RepLocAdd.DataSource = Nothing
+                RepLocAdd.DataSource = New DataTable
                 RepLocAdd.DataBind()
             End If
 
@@ -1387,7 +1382,7 @@ Partial Class HK_HouseKeepingHome
                 RepRmAdd.DataSource = dtRm
                 RepRmAdd.DataBind()
             Else
-                RepRmAdd.DataSource = Nothing
+                RepRmAdd.DataSource = New DataTable
                 RepRmAdd.DataBind()
             End If
             If dtDtdetl.Rows.Count > 0 Then
@@ -1397,7 +1392,7 @@ Partial Class HK_HouseKeepingHome
 
             Else
 
-                ReptTemp.DataSource = Nothing
+                ReptTemp.DataSource = New DataTable
                 ReptTemp.DataBind()
 
             End If
@@ -1422,16 +1417,16 @@ Partial Class HK_HouseKeepingHome
         End Try
     End Sub
     Protected Sub RepeaterClear()
-        RepEmployee.DataSource = Nothing
+        RepEmployee.DataSource = New DataTable
         RepEmployee.DataBind()
 
-        RepLocAdd.DataSource = Nothing
+        RepLocAdd.DataSource = New DataTable
         RepLocAdd.DataBind()
 
-        RepRmAdd.DataSource = Nothing
+        RepRmAdd.DataSource = New DataTable
         RepRmAdd.DataBind()
 
-        ReptTemp.DataSource = Nothing
+        ReptTemp.DataSource = New DataTable
         ReptTemp.DataBind()
     End Sub
     Protected Sub PlanListRepeaterLoad() 'click button Search Pop

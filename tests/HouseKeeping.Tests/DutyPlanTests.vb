@@ -240,6 +240,23 @@ Public Class DutyPlanTests
     End Sub
 
     <Fact>
+    Public Sub ClearedOrEmptiedDraftListsStayEmptyOnLaterPostbacks()
+        Dim withRoom = TestDatabase.AddPlan(today, today, "M", "ROOM", "E1", room:="B1")
+        Dim withoutRoom = TestDatabase.AddPlan(today, today, "M", "LOBBY", "E2", location:=1)
+        site.SetField("hidDpslno1", withRoom.ToString())
+        site.Press("btnRepeterAdd")
+        site.SetField("hidDpslno1", withoutRoom.ToString())
+        site.Press("btnRepeterAdd")
+        site.Press("btnSearchTemp", submit:=False)
+        Assert.Empty(site.RowValues("RepRmAdd", "hidRcodeR"))
+        site.Press("btnRepeaterClear")
+        site.Press("btnSearchTemp", submit:=False)
+        Assert.Empty(site.RowValues("RepEmployee", "hidECodeR"))
+        Assert.Empty(site.RowValues("RepLocAdd", "hidLocCodeR"))
+        Assert.Empty(site.RowValues("ReptTemp", "hidBlRpCode"))
+    End Sub
+
+    <Fact>
     Public Sub EditAndCopyOfTheListOpenThePlan()
         Dim plan = TestDatabase.AddPlan(today, today, "M", "MINE", "E1", location:=1)
         Search()
