@@ -92,10 +92,14 @@ Public Class DutyPlanTests
     <InlineData("01/03/2026", "", "Must enter to date......")>
     <InlineData("", "01/03/2026", "Must enter from date......")>
     Public Sub SearchDateChecks(first As String, last As String, message As String)
+        TestDatabase.AddPlan(today, today, "M", "LISTED", "E1", location:=1)
+        Search()
         site.SetField("txtScheFrom", first)
         site.SetField("txtScheTo", last)
         Search()
         Assert.Contains($"ShowError('Warning','{message}');", site.Html)
+        Assert.Empty(PlanRows())
+        site.Press("btnRepeaterClear")
         Assert.Empty(PlanRows())
     End Sub
 
