@@ -658,7 +658,7 @@ Partial Class HK_HouseKeepingHome
 
         With rob
             If txtEmpId.Value.Trim.Length > 0 And hidEmployee.Value.Trim.Length > 0 Then
-                .sEmpId = hidEmployee.Value.Trim.Replace("'", "''")
+                .sEmpId = hidEmployee.Value.Trim
             Else
                 RunScript("ShowError('Warning','Select employee from list...');")
                 txtEmpId.Focus()
@@ -695,7 +695,7 @@ Partial Class HK_HouseKeepingHome
             End If
 
             If txtCleanedBy.Value.Length > 0 Then
-                .sRemarks = txtCleanedBy.Value.Trim.Replace("'", "''").ToUpper
+                .sRemarks = txtCleanedBy.Value.Trim.ToUpper
             Else
                 RunScript("ShowError('Warning','Must enter remark ...');")
                 txtCleanedBy.Focus()
@@ -1104,7 +1104,7 @@ Partial Class HK_HouseKeepingHome
                 clsDtp.FromDate = dtFrom
                 clsDtp.ToDate = dtTo
                 clsDtp.userCode = Session("UserCode")
-                clsDtp.Remarks = hidRemarks.Value.Trim.ToUpper.Replace("'", "''")
+                clsDtp.Remarks = hidRemarks.Value.Trim.ToUpper
                 If (genFn.ConvertToDate(DateTime.Now.ToString("dd/MM/yyyy"), dtNow, "dd/MM/yyyy") = False) Then
                     Throw New Exception("Error in Now Date date")
                 End If

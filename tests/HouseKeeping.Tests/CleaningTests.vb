@@ -29,12 +29,12 @@ Public Class CleaningTests
 
     <Fact>
     Public Sub MarkLocationThenRoomCleanedCompletesTheirOpenRequests()
-        MarkCleaned("1", "", "E1", now, "mopped")
+        MarkCleaned("1", "", "E1", now, "didn't finish")
         Assert.Contains("ShowSuccess();", site.Html)
         Assert.Contains("locationRequest();", site.Html)
         MarkCleaned("", "B2", "E2", now, "beds made")
         Assert.Contains("displayRoom(", site.Html)
-        Assert.Equal({$"H1:1:C:E1:MOPPED:{now}", $"H1:B2:C:E2:BEDS MADE:{now}", "H2:2:O:::"}, Requests())
+        Assert.Equal({$"H1:1:C:E1:DIDN'T FINISH:{now}", $"H1:B2:C:E2:BEDS MADE:{now}", "H2:2:O:::"}, Requests())
     End Sub
 
     <Fact>

@@ -20,7 +20,7 @@ Public Class DutyPlanTests
     Private Function PlanRows() As String()
         Return Regex.Matches(site.Html, "<tr title=[\s\S]*?</tr>").Select(
             Function(row) Regex.Match(row.Value, "value=""(\d+)""").Groups(1).Value & ":" &
-                String.Join(":", Regex.Matches(row.Value, "<td[^>]*>\s*([^<]*?)\s*</td>").Select(Function(c) c.Groups(1).Value).Skip(3).Reverse())).ToArray()
+                String.Join(":", Regex.Matches(row.Value, "<td[^>]*>\s*([^<]*?)\s*</td>").Select(Function(c) Net.WebUtility.HtmlDecode(c.Groups(1).Value)).Skip(3).Reverse())).ToArray()
     End Function
 
     Private Sub Search()
@@ -166,15 +166,15 @@ Public Class DutyPlanTests
     <Fact>
     Public Sub SaveMakesOneDetailPerDayEmployeeAndLocationThenClearsTheDraft()
         Draft({"E1", "E2"}, {"1", "2"})
-        Save(today, today.AddDays(3), "first floor")
+        Save(today, today.AddDays(3), "Mrs O'Hara's ward")
         Assert.Contains("ShowError('Info','Data saved successfully ');", site.Html)
-        Assert.Equal({"FIRST FLOOR:M:" & today.ToString("yyyy-MM-dd") & ":" & today.AddDays(3).ToString("yyyy-MM-dd")},
+        Assert.Equal({"MRS O'HARA'S WARD:M:" & today.ToString("yyyy-MM-dd") & ":" & today.AddDays(3).ToString("yyyy-MM-dd")},
                      TestDatabase.Column("SELECT DPC_REMARKS || ':' || SH_TYPE || ':' || DPD_FDATE || ':' || DPD_TDATE FROM HK_DUTYPLANMAST"))
         ' DateDiff of the first and last day: three days, each with two employees at two locations
         Assert.Equal({"12"}, TestDatabase.Column("SELECT count(*) FROM HK_DUTYPLANDETL"))
         Assert.Equal({"3"}, TestDatabase.Column("SELECT count(DISTINCT DPD_SDATE) FROM HK_DUTYPLANDETL"))
         Assert.Empty(site.RowValues("RepEmployee", "hidECodeR"))
-        Assert.Single(PlanRows())
+        Assert.Equal("MRS O'HARA'S WARD:ANNA,BOB", Assert.Single(PlanRows()).Split({":"c}, 2)(1))
     End Sub
 
     <Fact>
