@@ -160,7 +160,8 @@ Partial Class HK_HouseKeepingHome
             RunScript("$('#NewScheduleDiv').show();")
 
         Catch ex As Exception
-
+            genFn.AddToLogFile("Method : " + System.Reflection.MethodBase.GetCurrentMethod().Name + " , Exception: " + ex.Message + " Exception Path : " + HttpContext.Current.Request.RawUrl, ex, "", "")
+            genFn.RunScript(Me, "ShowError('Error','Failed to search duty plan...... " & HttpUtility.JavaScriptStringEncode(ex.Message) & "');", True)
         Finally
             _dtRec.Dispose()
             _dtEmpRec.Dispose()
@@ -560,25 +561,27 @@ Partial Class HK_HouseKeepingHome
 
             If chkMonthly.Checked = True And chkWeekely.Checked = True And chkDaily.Checked = True Then
             Else
+                Dim strType As String = ""
                 If chkMonthly.Checked = True Then
-                    strPlan = strPlan + "AND HK_DUTYPLANMAST.SH_TYPE='M'"
+                    strType = strType + " OR HK_DUTYPLANMAST.SH_TYPE='M'"
                 End If
                 If chkWeekely.Checked = True Then
-                    strPlan = strPlan + "AND HK_DUTYPLANMAST.SH_TYPE='W'"
+                    strType = strType + " OR HK_DUTYPLANMAST.SH_TYPE='W'"
                 End If
                 If chkDaily.Checked = True Then
-                    strPlan = strPlan + "AND HK_DUTYPLANMAST.SH_TYPE='D'"
+                    strType = strType + " OR HK_DUTYPLANMAST.SH_TYPE='D'"
                 End If
+                If strType <> "" Then strPlan = strPlan + " AND (" + strType.Substring(4) + ")"
             End If
             If cmbEmpSnSearch.SelectedValue.Trim.Length > 0 Then
                 strWhere = strWhere & "   AND HK_DUTYPLANDETL.EM_CODE='" & cmbEmpSnSearch.SelectedValue.Trim.Replace("'", "''") & "' "
             End If
             If CmbLocationShSearch.SelectedValue.Trim.Length > 0 Then
-                strWhere = strWhere & "  AND HK_DUTYPLANDETL.HL_CODE='" & CmbLocationShSearch.SelectedValue.Trim.Replace("'", "''") & "' "
+                strWhere = strWhere & "  AND (HK_DUTYPLANDETL.HL_CODE='" & CmbLocationShSearch.SelectedValue.Trim.Replace("'", "''") & "') "
             End If
             If CmbRoomShSearch.SelectedValue.Trim.Length > 0 Then
                 If CmbLocationShSearch.SelectedValue.Trim.Length > 0 Then
-                    strWhere = strWhere & "   OR HK_DUTYPLANDETL.BD_CODE='" & CmbRoomShSearch.SelectedValue.Trim.Replace("'", "''") & "' "
+                    strWhere = strWhere.TrimEnd(" "c, ")"c) & "   OR HK_DUTYPLANDETL.BD_CODE='" & CmbRoomShSearch.SelectedValue.Trim.Replace("'", "''") & "') "
                 Else
                     strWhere = strWhere & "   AND HK_DUTYPLANDETL.BD_CODE='" & CmbRoomShSearch.SelectedValue.Trim.Replace("'", "''") & "' "
 
@@ -684,7 +687,10 @@ Partial Class HK_HouseKeepingHome
                     End If
                 Else
                     RunScript("ShowError('Warning','Invalid date format ');")
-                    Throw New Exception("Invalid Transaction Date")
+                    txtCleanedTime.Focus()
+                    RunScript("datepickerSet();")
+                    RunScript("ShowPopup();")
+                    Exit Sub
                 End If
             Else
                 RunScript("ShowError('Warning','Must enter time ...');")
@@ -965,6 +971,11 @@ Partial Class HK_HouseKeepingHome
                     RunScript("$('#btnSaveDutyPlan').prop( 'disabled', false );")
                     Throw New Exception("Error in From Date")
                 End If
+            Else
+                RunScript("$('#btnSaveDutyPlan').prop( 'disabled', false );")
+                genFn.RunScript(Me, "$('.txtFromDate').focus();", False)
+                genFn.RunScript(Me, "ShowError('Warning','Must enter from date ');", True)
+                Return False
             End If
 
             If hidToDate.Value <> "" Then
@@ -993,7 +1004,7 @@ Partial Class HK_HouseKeepingHome
                 Return False
             End If
 
-            _dateNo = DateDiff(DateInterval.Day, dtFrom, dtTo)
+            _dateNo = DateDiff(DateInterval.Day, dtFrom, dtTo) + 1
 
             dt_Emp.Columns.Add("ECode", GetType(String))
             dt_Emp.Columns.Add("ShCode", GetType(String))
@@ -1213,7 +1224,7 @@ Partial Class HK_HouseKeepingHome
             dt_Loc1.Dispose()
         End Try
 
-        Return True
+        Return _bRet
     End Function
 
     ''' <summary>
@@ -1476,7 +1487,7 @@ Partial Class HK_HouseKeepingHome
         Dim ssvalue As String
 
         Dim sOutLet As String = ""
-        drOutlet = dtOutLets.Select("OU_CODE='" & sOutLetCode & "'")
+        drOutlet = dtOutLets.Select("OU_CODE='" & sOutLetCode.Replace("'", "''") & "'")
 
         If drOutlet.Length > 0 Then
             sOutLet = drOutlet(0)("OUC_DESC").ToString

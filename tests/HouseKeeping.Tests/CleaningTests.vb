@@ -55,8 +55,9 @@ Public Class CleaningTests
         site.SetField("hdnReqDate", Date.Now.AddHours(1).ToString("dd\/MM\/yyyy hh:mm tt", Globalization.CultureInfo.InvariantCulture))
         MarkCleaned("1", "", "E1", now, "x")
         Assert.Contains("ShowError('Warning','Date cannot be greater than Requested Date ');", site.Html)
-        ' a time in another format ends the request with the handler's exception
-        Assert.Contains("Invalid Transaction Date", MarkCleaned("1", "", "E1", "2026-12-16 10:00", "x"))
+        MarkCleaned("1", "", "E1", "2026-12-16 10:00", "x")
+        Assert.Contains("ShowError('Warning','Invalid date format ');", site.Html)
+        Assert.Contains("ShowPopup();", site.Scripts)
         Assert.All(Requests(), Sub(r) Assert.Contains(":O:", r))
     End Sub
 

@@ -78,9 +78,14 @@ Public Class DutyPlanTests
         Assert.Equal({monthly}, slnos())
         site.SetField("CmbLocationShSearch", "") : site.SetField("CmbRoomShSearch", "B1") : Search()
         Assert.Equal({weekly}, slnos())
-        site.SetField("CmbRoomShSearch", "") : site.SetField("chkMonthly", "on") : Search()
+        ' a location or the room, for the chosen employee
+        site.SetField("cmbEmpSnSearch", "E1") : site.SetField("CmbLocationShSearch", "1") : Search()
         Assert.Equal({monthly}, slnos())
-        site.SetField("chkMonthly", Nothing)
+        site.SetField("cmbEmpSnSearch", "") : site.SetField("CmbLocationShSearch", "") : site.SetField("CmbRoomShSearch", "") : site.SetField("chkMonthly", "on") : Search()
+        Assert.Equal({monthly}, slnos())
+        site.SetField("chkWeekely", "on") : Search()
+        Assert.Equal({weekly, monthly}, slnos())
+        site.SetField("chkMonthly", Nothing) : site.SetField("chkWeekely", Nothing)
         site.SetField("txtScheFrom", Text(today.AddDays(1))) : site.SetField("txtScheTo", Text(today.AddDays(2))) : Search()
         Assert.Empty(slnos())
         Assert.Contains("ShowError('Warning','no data found');", site.Html)
@@ -170,9 +175,9 @@ Public Class DutyPlanTests
         Assert.Contains("ShowError('Info','Data saved successfully ');", site.Html)
         Assert.Equal({"MRS O'HARA'S WARD:M:" & today.ToString("yyyy-MM-dd") & ":" & today.AddDays(3).ToString("yyyy-MM-dd")},
                      TestDatabase.Column("SELECT DPC_REMARKS || ':' || SH_TYPE || ':' || DPD_FDATE || ':' || DPD_TDATE FROM HK_DUTYPLANMAST"))
-        ' DateDiff of the first and last day: three days, each with two employees at two locations
-        Assert.Equal({"12"}, TestDatabase.Column("SELECT count(*) FROM HK_DUTYPLANDETL"))
-        Assert.Equal({"3"}, TestDatabase.Column("SELECT count(DISTINCT DPD_SDATE) FROM HK_DUTYPLANDETL"))
+        ' the first to the last day: four days, each with two employees at two locations
+        Assert.Equal({"16"}, TestDatabase.Column("SELECT count(*) FROM HK_DUTYPLANDETL"))
+        Assert.Equal({"4"}, TestDatabase.Column("SELECT count(DISTINCT DPD_SDATE) FROM HK_DUTYPLANDETL"))
         Assert.Empty(site.RowValues("RepEmployee", "hidECodeR"))
         Assert.Equal("MRS O'HARA'S WARD:ANNA,BOB", Assert.Single(PlanRows()).Split({":"c}, 2)(1))
     End Sub
@@ -204,6 +209,9 @@ Public Class DutyPlanTests
         site.Press("btnLocationRemove")
         Save(today, today, "x")
         Assert.Contains("ShowError('Warning','Must enter atleast one location or room category ');", site.Html)
+        site.SetField("hidFrmDate", "")
+        site.Press("btnTempSave")
+        Assert.Contains("ShowError('Warning','Must enter from date ');", site.Html)
         Assert.Empty(TestDatabase.Column("SELECT DP_SLNO FROM HK_DUTYPLANMAST"))
     End Sub
 
@@ -235,7 +243,7 @@ Public Class DutyPlanTests
         Save(today, today.AddDays(2), "mine again")
         Assert.Contains("ShowError('Info','Data updated successfully ');", site.Html)
         Assert.Equal({"MINE AGAIN", "OTHER"}, TestDatabase.Column("SELECT DPC_REMARKS FROM HK_DUTYPLANMAST ORDER BY DP_SLNO DESC"))
-        Assert.Equal({"4"}, TestDatabase.Column($"SELECT count(*) FROM HK_DUTYPLANDETL WHERE DP_SLNO = {plan}"))
+        Assert.Equal({"6"}, TestDatabase.Column($"SELECT count(*) FROM HK_DUTYPLANDETL WHERE DP_SLNO = {plan}"))
         Assert.Equal({"1"}, TestDatabase.Column($"SELECT count(*) FROM HK_DUTYPLANDETL WHERE DP_SLNO = {other}"))
 
         site.Press("btnRepeaterClear")
