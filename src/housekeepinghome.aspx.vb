@@ -203,16 +203,16 @@ Partial Class HK_HouseKeepingHome
             End With
 
             For Each dr As DataRow In dt.Rows
-                If dr("BlCode").ToString = hidBuildingCode.Value.Trim.ToString And dr("FlCode").ToString = hidFloreCode.Value.Trim.ToString Then
+                If dr("BlCode").ToString = hidBuildingCode.Value.Trim And dr("FlCode").ToString = hidFloreCode.Value.Trim Then
                     _genFn.RunScript(Me, "ShowError('Warning',' Building with floor already added ');", True)
                     Exit Sub
                 End If
             Next
 
-            If hidBuildingCode.Value.Trim.ToString.Length > 0 And hidFloreCode.Value.Trim.ToString.Length > 0 Then
+            If hidBuildingCode.Value.Trim.Length > 0 And hidFloreCode.Value.Trim.Length > 0 Then
                 dr1 = dt.NewRow()
-                dr1("BlCode") = hidBuildingCode.Value.Trim.ToString
-                dr1("FlCode") = hidFloreCode.Value.Trim.ToString
+                dr1("BlCode") = hidBuildingCode.Value.Trim
+                dr1("FlCode") = hidFloreCode.Value.Trim
                 dt.Rows.Add(dr1)
                 dt.AcceptChanges()
                 ReptTemp.DataSource = dt
@@ -259,17 +259,17 @@ Partial Class HK_HouseKeepingHome
 
             'to avoid duplicates check for same Employee code
             For Each dr As DataRow In dt.Rows
-                If dr("ECode").ToString = hidEmpCodeMain.Value.Trim.ToString Then
+                If dr("ECode").ToString = hidEmpCodeMain.Value.Trim Then
                     _genFn.RunScript(Me, "ShowError('Warning','Employee is already added ');", True)
                     Exit Sub
                 End If
             Next
 
-            If hidEmpCodeMain.Value.Trim.ToString.Length > 0 And hidShCodeMain.Value.Trim.ToString.Length > 0 And hidWeakCodeMain.Value.Trim.ToString.Length > 0 Then
+            If hidEmpCodeMain.Value.Trim.Length > 0 And hidShCodeMain.Value.Trim.Length > 0 And hidWeakCodeMain.Value.Trim.Length > 0 Then
                 dr1 = dt.NewRow()
-                dr1("ECode") = hidEmpCodeMain.Value.Trim.ToString
-                dr1("ShCode") = hidShCodeMain.Value.Trim.ToString
-                dr1("WekCode") = hidWeakCodeMain.Value.Trim.ToString
+                dr1("ECode") = hidEmpCodeMain.Value.Trim
+                dr1("ShCode") = hidShCodeMain.Value.Trim
+                dr1("WekCode") = hidWeakCodeMain.Value.Trim
                 dt.Rows.Add(dr1)
                 dt.AcceptChanges()
                 RepEmployee.DataSource = dt
@@ -309,11 +309,11 @@ Partial Class HK_HouseKeepingHome
                 Next
             End With
 
-            If hidLocCodeMain.Value.Trim.ToString.Length > 0 And hidBuildingCode.Value.Trim.ToString.Length > 0 And hidFloreCode.Value.Trim.ToString.Length > 0 Then
+            If hidLocCodeMain.Value.Trim.Length > 0 And hidBuildingCode.Value.Trim.Length > 0 And hidFloreCode.Value.Trim.Length > 0 Then
                 dr1 = dt.NewRow()
-                dr1("LocCode") = hidLocCodeMain.Value.Trim.ToString
-                dr1("BlCode") = hidBuildingCode.Value.Trim.ToString
-                dr1("FlCode") = hidFloreCode.Value.Trim.ToString
+                dr1("LocCode") = hidLocCodeMain.Value.Trim
+                dr1("BlCode") = hidBuildingCode.Value.Trim
+                dr1("FlCode") = hidFloreCode.Value.Trim
                 dt.Rows.Add(dr1)
                 dt.AcceptChanges()
                 RepLocAdd.DataSource = dt
@@ -345,9 +345,9 @@ Partial Class HK_HouseKeepingHome
 
                 For i As Integer = 0 To word.Count - 1
                     dr1 = dt.NewRow()
-                    dr1("LocCode") = CType(word(i), String)
-                    dr1("BlCode") = hidBuildingCode.Value.Trim.ToString
-                    dr1("FlCode") = hidFloreCode.Value.Trim.ToString
+                    dr1("LocCode") = word(i)
+                    dr1("BlCode") = hidBuildingCode.Value.Trim
+                    dr1("FlCode") = hidFloreCode.Value.Trim
                     dt.Rows.Add(dr1)
                 Next
             End With
@@ -389,13 +389,13 @@ Partial Class HK_HouseKeepingHome
                     dt.Rows.Add(dr1)
                 Next
             End With
-            If hidRomCodeMain.Value.Trim.ToString.Length > 0 And hidBuildingCode.Value.Trim.ToString.Length > 0 And hidFloreCode.Value.Trim.ToString.Length > 0 Then
+            If hidRomCodeMain.Value.Trim.Length > 0 And hidBuildingCode.Value.Trim.Length > 0 And hidFloreCode.Value.Trim.Length > 0 Then
                 dt1 = New DataTable
                 dr1 = dt.NewRow()
-                dr1("Rcode") = hidRomCodeMain.Value.Trim.ToString
-                dr1("BlCode") = hidBuildingCode.Value.Trim.ToString
-                dr1("FlCode") = hidFloreCode.Value.Trim.ToString
-                dt1 = bllduty.GetHkroomsBasedOnFloor("BED.BD_CODE= '" & hidRomCodeMain.Value.Trim.ToString.Replace("'", "''") & "'")
+                dr1("Rcode") = hidRomCodeMain.Value.Trim
+                dr1("BlCode") = hidBuildingCode.Value.Trim
+                dr1("FlCode") = hidFloreCode.Value.Trim
+                dt1 = bllduty.GetHkroomsBasedOnFloor("BED.BD_CODE= '" & hidRomCodeMain.Value.Trim.Replace("'", "''") & "'")
                 dr1("NsCode") = dt1.Rows(0)("NS_CODE").ToString.Trim
                 dt.Rows.Add(dr1)
                 dt.AcceptChanges()
@@ -436,10 +436,10 @@ Partial Class HK_HouseKeepingHome
             With RepRmAdd
                 For i As Integer = 0 To word.Count - 1
                     dr1 = dt.NewRow()
-                    dr1("Rcode") = CType(word(i), String)
-                    dr1("BlCode") = hidBuildingCode.Value.Trim.ToString
-                    dr1("FlCode") = hidFloreCode.Value.Trim.ToString
-                    dt1 = bllduty.GetHkroomsBasedOnFloor("BED.BD_CODE= '" & word(i).Trim.ToString.Replace("'", "''") & "'")
+                    dr1("Rcode") = word(i)
+                    dr1("BlCode") = hidBuildingCode.Value.Trim
+                    dr1("FlCode") = hidFloreCode.Value.Trim
+                    dt1 = bllduty.GetHkroomsBasedOnFloor("BED.BD_CODE= '" & word(i).Trim.Replace("'", "''") & "'")
                     If dt1.Rows.Count > 0 Then
                         dr1("NsCode") = dt1.Rows(0)("NS_CODE").ToString.Trim
                     End If
