@@ -39,7 +39,6 @@ Partial Class HK_HouseKeepingHome
                 cmbEmpSnSearch.Items.Insert(0, itemEmp)
                 _dtemp1.Dispose()
 
-                _dtemp1 = New DataTable
                 'location
                 _dtemp1 = bllDuty.RetriveHKLocation("", " AND L.HLC_STATUS='Y' ")
                 CmbLocationShSearch.DataSource = _dtemp1
@@ -49,7 +48,6 @@ Partial Class HK_HouseKeepingHome
                 CmbLocationShSearch.Items.Insert(0, itemEmp)
                 _dtemp1.Dispose()
 
-                _dtemp1 = New DataTable
                 'room
                 _dtemp1 = bllDuty.GetBedDet("", "", "")
                 CmbRoomShSearch.DataSource = _dtemp1
@@ -67,7 +65,6 @@ Partial Class HK_HouseKeepingHome
                 RunScript("$('#DivOtlSel').effect('pulsate',3000);", True)
 
 
-                _dtemp1 = New DataTable
                 _dtemp1 = bllDuty.GetParamInfo(Session("HoCode"))
                 If _dtemp1.Rows.Count > 0 Then
                     If Not IsDBNull(_dtemp1.Rows(0)("HKC_DEFAULTOUTLET")) Then
@@ -233,7 +230,7 @@ Partial Class HK_HouseKeepingHome
     End Sub
     Protected Sub btnTempSave_Click(sender As Object, e As EventArgs) Handles btnTempSave.Click
 
-        Dim bABC As Boolean = SaveDutyPlan()
+        SaveDutyPlan()
 
 
 
@@ -390,7 +387,6 @@ Partial Class HK_HouseKeepingHome
                 Next
             End With
             If hidRomCodeMain.Value.Trim.Length > 0 And hidBuildingCode.Value.Trim.Length > 0 And hidFloreCode.Value.Trim.Length > 0 Then
-                dt1 = New DataTable
                 dr1 = dt.NewRow()
                 dr1("Rcode") = hidRomCodeMain.Value.Trim
                 dr1("BlCode") = hidBuildingCode.Value.Trim
@@ -432,7 +428,6 @@ Partial Class HK_HouseKeepingHome
             dt.Columns.Add("NsCode", GetType(String))
             word = hdnAllRoomCode.Value.Split(New Char() {","c})
 
-            dt1 = New DataTable
             With RepRmAdd
                 For i As Integer = 0 To word.Count - 1
                     dr1 = dt.NewRow()
@@ -773,7 +768,6 @@ Partial Class HK_HouseKeepingHome
         Dim dr1 As DataRow
         Dim i As Integer
         Dim j As Integer
-        Dim scase As Integer
         Try
             dt.Columns.Add("Rcode", GetType(String))
             dt.Columns.Add("BlCode", GetType(String))
@@ -789,7 +783,6 @@ Partial Class HK_HouseKeepingHome
                     Nscode = CType(RepRmAdd.Items(i).FindControl("hidNsCodeRR"), HtmlInputHidden).Value.Trim
                     If Rcode.Trim = hidRomCodeMain.Value.Trim And Bcode.Trim = hidBuildingCode.Value.Trim And Fcode.Trim = hidFloreCode.Value.Trim Then
                         j = 0
-                        scase = 2
                     Else
                         dr1("Rcode") = CType(RepRmAdd.Items(i).FindControl("hidRcodeR"), HtmlInputHidden).Value.Trim
                         dr1("BlCode") = CType(RepRmAdd.Items(i).FindControl("hidBlCodeRR"), HtmlInputHidden).Value.Trim
@@ -907,7 +900,6 @@ Partial Class HK_HouseKeepingHome
     <WebMethod()> _
     Public Shared Function GetEmp() As Dictionary(Of String, String)
         Dim dt As New DataTable
-        Dim _sbdrname As New System.Text.StringBuilder
         Dim bllHouse As New HouseKeepingBLL
         Dim _returnValue As New Dictionary(Of String, String)
 
@@ -1481,10 +1473,7 @@ Partial Class HK_HouseKeepingHome
         Dim dtOutLets As DataTable
         Dim drOutlet() As DataRow
         Dim idOutLetname As New System.Text.StringBuilder
-        Dim sOutletCodelist As String = sOutLetCode.Trim
         dtOutLets = bllHouse.GetHKoutlets("HK", HttpContext.Current.Session("HoCode"))
-        Dim _sbOutlets As String = ""
-        Dim ssvalue As String
 
         Dim sOutLet As String = ""
         drOutlet = dtOutLets.Select("OU_CODE='" & sOutLetCode.Replace("'", "''") & "'")
@@ -1498,7 +1487,6 @@ Partial Class HK_HouseKeepingHome
 
         HttpContext.Current.Session("IndentOutletCode") = sOutLetCode
         HttpContext.Current.Session("IndentOutletName") = sOutLet
-        ssvalue = idOutLetname.ToString
-        Return ssvalue
+        Return idOutLetname.ToString
     End Function
 End Class
