@@ -110,7 +110,7 @@ Partial Class HK_HouseKeepingHome
         'search temp repeater
         Dim genFn As New GenFunction
         Dim strWhere As String = ""
-        Dim strWhere1 As String = ""
+        Dim strEmployees As String = ""
         Dim bllduty As New HouseKeepingBLL
         Dim _dtRec As New DataTable
         Dim _dtEmpRec As New DataTable
@@ -141,11 +141,11 @@ Partial Class HK_HouseKeepingHome
                 'run for schedule employees
                 For Each dr As DataRow In _dtEmpRec.Rows
                     If dr1("DP_SLNO") = dr("DP_SLNO") Then
-                        strWhere1 = strWhere1 & dr("EMC_NAME").ToString.Trim & ","
+                        strEmployees = strEmployees & dr("EMC_NAME").ToString.Trim & ","
                     End If
                 Next
-                dr1("Employees") = strWhere1.TrimEnd(",")
-                strWhere1 = ""
+                dr1("Employees") = strEmployees.TrimEnd(",")
+                strEmployees = ""
 
                 _dtRec.AcceptChanges()
             Next
@@ -518,7 +518,7 @@ Partial Class HK_HouseKeepingHome
         Dim bllduty As New HouseKeepingBLL
         Dim _dtRec As New DataTable
         Dim _dtEmpRec As New DataTable
-        Dim strWhere1 As String = ""
+        Dim strEmployees As String = ""
 
         Try
             RptPlanList.DataSource = New DataTable
@@ -596,11 +596,11 @@ Partial Class HK_HouseKeepingHome
                     'run for schedule employees
                     For Each dr1 As DataRow In _dtEmpRec.Rows
                         If dr("DP_SLNO") = dr1("DP_SLNO") Then
-                            strWhere1 = strWhere1 & dr1("EMC_NAME").ToString.Trim & ","
+                            strEmployees = strEmployees & dr1("EMC_NAME").ToString.Trim & ","
                         End If
                     Next
-                    dr("Employees") = strWhere1.TrimEnd(",")
-                    strWhere1 = ""
+                    dr("Employees") = strEmployees.TrimEnd(",")
+                    strEmployees = ""
                     _dtRec.AcceptChanges()
                 Next
             End If
@@ -647,14 +647,14 @@ Partial Class HK_HouseKeepingHome
     'for save button click functionality
     Protected Sub btnSave_Click(sender As Object, e As EventArgs) Handles btnSave.Click
         Dim genFn As New GenFunction
-        Dim rob As New CleaningRequestDto
+        Dim cleaningRequest As New CleaningRequestDto
         Dim dtCleaned As DateTime
         Dim _reqDate As DateTime
         Dim bllHouse As New HouseKeepingBLL
         Dim bSave As Boolean = False
         Dim sCleanedDate As String
 
-        With rob
+        With cleaningRequest
             If txtEmpId.Value.Trim.Length > 0 And hidEmployee.Value.Trim.Length > 0 Then
                 .sEmpId = hidEmployee.Value.Trim
             Else
@@ -733,8 +733,8 @@ Partial Class HK_HouseKeepingHome
             .cStatus = hidcLStatus.Value.Trim
         End With
 
-        rob.MH_CODE = Session("HoCode").ToString()
-        bSave = bllHouse.updateCompleteClRequest(rob)
+        cleaningRequest.MH_CODE = Session("HoCode").ToString()
+        bSave = bllHouse.updateCompleteClRequest(cleaningRequest)
 
 
         If bSave Then
@@ -1135,15 +1135,15 @@ Partial Class HK_HouseKeepingHome
 
                         RunScript("$('#btnSaveDutyPlan').prop( 'disabled', false);", True)
                         genFn.RunScript(Me, "$('.txtFromDate').focus();", False)
-                        Dim strQmg As String = "ShowError('Error','"
-                        strQmg = strQmg & " Date between " & dtFrom.ToString("dd/MM/yyyy", System.Globalization.CultureInfo.InvariantCulture) & " - " & dtTo.ToString("dd/MM/yyyy", System.Globalization.CultureInfo.InvariantCulture) & " "
+                        Dim strMsg As String = "ShowError('Error','"
+                        strMsg = strMsg & " Date between " & dtFrom.ToString("dd/MM/yyyy", System.Globalization.CultureInfo.InvariantCulture) & " - " & dtTo.ToString("dd/MM/yyyy", System.Globalization.CultureInfo.InvariantCulture) & " "
                         For i = 0 To dt2.Rows.Count - 1
-                            strQmg = strQmg & HttpUtility.JavaScriptStringEncode(dt2.Rows(i)("SHC_NAME").ToString) & "- shift is already alloted to " & HttpUtility.JavaScriptStringEncode(dt2.Rows(i)("EMC_NAME").ToString) & " and "
+                            strMsg = strMsg & HttpUtility.JavaScriptStringEncode(dt2.Rows(i)("SHC_NAME").ToString) & "- shift is already alloted to " & HttpUtility.JavaScriptStringEncode(dt2.Rows(i)("EMC_NAME").ToString) & " and "
                         Next
-                        strQmg = strQmg.Substring(0, strQmg.Length - 4)
-                        strQmg = strQmg & "');"
+                        strMsg = strMsg.Substring(0, strMsg.Length - 4)
+                        strMsg = strMsg & "');"
 
-                        genFn.RunScript(Me, strQmg, True)
+                        genFn.RunScript(Me, strMsg, True)
 
                         dt2.Dispose()
                         dtemp1.Dispose()
@@ -1224,7 +1224,7 @@ Partial Class HK_HouseKeepingHome
     ''' </summary>
     ''' <returns></returns>
     ''' <remarks></remarks>
-    Public Function ValidateHeADER() As Boolean
+    Public Function ValidateHeader() As Boolean
         Dim genFn As New GenFunction
         Dim dtFrom As DateTime
         Dim dtToo As DateTime
@@ -1283,7 +1283,7 @@ Partial Class HK_HouseKeepingHome
 
         Dim dtdetlList As New List(Of Cylaza.Mediware.CAS.Core.HK_DutyPlanDetailDto)
 
-        Dim dtLoc As DataTable
+        Dim dtEmp As DataTable
         Dim dtRm As DataTable
 
 
@@ -1294,8 +1294,8 @@ Partial Class HK_HouseKeepingHome
 
         Dim dutyPlan As HK_DutyPlanDto
 
-        Dim dtDtdetl As DataTable
-        Dim dtLoc2 As DataTable
+        Dim dtBuild As DataTable
+        Dim dtLoc As DataTable
 
 
         Try
@@ -1360,21 +1360,21 @@ Partial Class HK_HouseKeepingHome
                 End With
             Next
 
-            dtDtdetl = dtBuild1.DefaultView.ToTable(True)
-            dtLoc = dtEmp1.DefaultView.ToTable(True)
-            dtLoc2 = dtLoc1.DefaultView.ToTable(True)
+            dtBuild = dtBuild1.DefaultView.ToTable(True)
+            dtEmp = dtEmp1.DefaultView.ToTable(True)
+            dtLoc = dtLoc1.DefaultView.ToTable(True)
             dtRm = dtRm1.DefaultView.ToTable(True)
 
-            If dtLoc.Rows.Count > 0 Then
-                RepEmployee.DataSource = dtLoc
+            If dtEmp.Rows.Count > 0 Then
+                RepEmployee.DataSource = dtEmp
                 RepEmployee.DataBind()
             Else
                 RepEmployee.DataSource = New DataTable
                 RepEmployee.DataBind()
             End If
 
-            If dtLoc2.Rows.Count > 0 Then
-                RepLocAdd.DataSource = dtLoc2
+            If dtLoc.Rows.Count > 0 Then
+                RepLocAdd.DataSource = dtLoc
                 RepLocAdd.DataBind()
             Else
                 RepLocAdd.DataSource = New DataTable
@@ -1388,9 +1388,9 @@ Partial Class HK_HouseKeepingHome
                 RepRmAdd.DataSource = New DataTable
                 RepRmAdd.DataBind()
             End If
-            If dtDtdetl.Rows.Count > 0 Then
+            If dtBuild.Rows.Count > 0 Then
 
-                ReptTemp.DataSource = dtDtdetl
+                ReptTemp.DataSource = dtBuild
                 ReptTemp.DataBind()
 
             Else
@@ -1399,9 +1399,9 @@ Partial Class HK_HouseKeepingHome
                 ReptTemp.DataBind()
 
             End If
-            dtDtdetl.Dispose()
+            dtBuild.Dispose()
+            dtEmp.Dispose()
             dtLoc.Dispose()
-            dtLoc2.Dispose()
             dtRm.Dispose()
 
         Catch ex As Exception
@@ -1433,7 +1433,7 @@ Partial Class HK_HouseKeepingHome
         ReptTemp.DataBind()
     End Sub
     Protected Sub PlanListRepeaterLoad() 'click button Search Pop
-        Dim strWhere1 As String = ""
+        Dim strEmployees As String = ""
         Dim bllduty As New HouseKeepingBLL
         Dim _dtRec As New DataTable
         Dim _dtEmpRec As New DataTable
@@ -1451,11 +1451,11 @@ Partial Class HK_HouseKeepingHome
             'run for schedule employees
             For Each dr1 As DataRow In _dtEmpRec.Rows
                 If dr("DP_SLNO") = dr1("DP_SLNO") Then
-                    strWhere1 = strWhere1 & dr1("EMC_NAME").ToString.Trim & ","
+                    strEmployees = strEmployees & dr1("EMC_NAME").ToString.Trim & ","
                 End If
             Next
-            dr("Employees") = strWhere1.TrimEnd(",")
-            strWhere1 = ""
+            dr("Employees") = strEmployees.TrimEnd(",")
+            strEmployees = ""
             _dtRec.AcceptChanges()
         Next
 
