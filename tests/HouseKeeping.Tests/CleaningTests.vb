@@ -1,4 +1,4 @@
-' Jobs 12 to 14: marking a location or a room cleaned, the popup's employees and the outlet.
+' Marking a location or a room cleaned, the popup's employees and the outlet.
 <Collection("site")>
 Public Class CleaningTests
     Private ReadOnly site As TestSite

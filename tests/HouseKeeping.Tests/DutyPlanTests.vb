@@ -1,6 +1,6 @@
 Imports System.Text.RegularExpressions
 
-' Jobs 2 to 11 and 15: the duty plan handlers and page methods, run as the page's script runs them.
+' The duty plan handlers and page methods, run as the page's script runs them.
 <Collection("site")>
 Public Class DutyPlanTests
     Private ReadOnly site As TestSite
