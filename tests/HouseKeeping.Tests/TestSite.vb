@@ -58,10 +58,6 @@ Public Class TestSite
         If value Is Nothing Then Fields.Remove(Prefix & id) Else Fields(Prefix & id) = value
     End Sub
 
-    Public Function Field(id As String) As String
-        Return If(Fields.GetValueOrDefault(Prefix & id), "")
-    End Function
-
     ' Presses a submit button (Button) or an input button that posts back through __doPostBack.
     Public Function Press(id As String, Optional submit As Boolean = True) As String
         Dim form As New Dictionary(Of String, String)(Fields)
